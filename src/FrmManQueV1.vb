@@ -277,4 +277,33 @@ Partial Public Class FrmManQueV1
         Vars.WriteLog("Finalizando Aplicacion")
     End Sub
 
+    Private Sub FrmManQueV1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        LeeSettings()
+        AddBtn()
+        CheckRfcConn()
+        btnConn.BackColor = If(bolConn, Color.Green, Color.Red)
+        ReadOrderDates()
+        ' lstOrderDates(n) es la fecha de Order<n>.que; la entrada 0 no es archivo.
+        CboOrder.Items.AddRange(lstOrderDates.Skip(1).ToArray())
+        If CboOrder.Items.Count > 0 Then CboOrder.SelectedIndex = 0
+    End Sub
+
+    Private Sub BtnOpenOrder_Click(sender As Object, e As EventArgs) Handles BtnOpenOrder.Click
+        If LeeOrderQue("C:\Pos\Order" & (CboOrder.SelectedIndex + 1).ToString & ".que") Then
+            Me.Text = "LanviTix - " & mStrOrdSourceFile
+        End If
+    End Sub
+
+    Private Sub BtnFolios_Click(sender As Object, e As EventArgs) Handles BtnFolios.Click
+        Using frm As New FrmFolios
+            frm.ShowDialog()
+        End Using
+    End Sub
+
+    Private Sub btnCfg_Click(sender As Object, e As EventArgs) Handles btnCfg.Click
+        Using frm As New FrmImpNtas
+            frm.ShowDialog()
+        End Using
+    End Sub
+
 End Class
