@@ -565,7 +565,7 @@ Public Class FrmFolios
         Dim sourceFileName As String = System.IO.Path.GetFileNameWithoutExtension(mStrOrdSourceFile)
         Dim sourceFileExt As String = System.IO.Path.GetExtension(mStrOrdSourceFile)
         ' The backup sits next to the source as name_FQ.ext and overwrites any earlier backup.
-        mStrOrdSourceBKFile = sourceFolder + "\" & sourceFileName & "_FQ" & sourceFileExt
+        mStrOrdSourceBKFile = System.IO.Path.Combine(sourceFolder, sourceFileName & "_FQ" & sourceFileExt)
 
         'Respaldar Archivo Order
         Try
