@@ -283,7 +283,7 @@ Partial Public Class FrmManQueV1
         CheckRfcConn()
         btnConn.BackColor = If(bolConn, Color.Green, Color.Red)
         ReadOrderDates()
-        ' lstOrderDates(n) es la fecha de Order<n>.que; la entrada 0 no es archivo.
+        ' La entrada 0 ("010101") no es archivo: el renglon i del combo abre Order<i+1>.que.
         CboOrder.Items.AddRange(lstOrderDates.Skip(1).ToArray())
         If CboOrder.Items.Count > 0 Then CboOrder.SelectedIndex = 0
     End Sub
