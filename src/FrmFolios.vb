@@ -685,7 +685,7 @@ Public Class FrmFolios
         Dim dt As New DataTable
         ' The database name is built from the license and the first four characters of
         ' mFecInicial.
-        cn = New SqlConnection("Server=" & stServer & ";uid=sa;pwd=<password>;database=BDRfc_" & stLic & "_" & mFecInicial.Substring(0, 4))
+        cn = New SqlConnection("Server=" & stServer & ";uid=" & mStrSQLUsr & ";pwd=" & mStrSQLPwd & ";database=BDRfc_" & stLic & "_" & mFecInicial.Substring(0, 4))
         Dim ListFacFolios As New List(Of String)
 
         ListFacFolios.Clear()

@@ -82,7 +82,7 @@ Partial Public Class FrmManQueV1
     Public Sub CheckRfcConn()
         Dim sqlCnn As New SqlConnection
         Dim sqlCmd As New SqlCommand
-        sqlCnn = New SqlConnection("Server=" & mStrSQLSvr & ";uid=sa;pwd=YOUR_PASSWORD;database=master")
+        sqlCnn = New SqlConnection("Server=" & mStrSQLSvr & ";uid=" & mStrSQLUsr & ";pwd=" & mStrSQLPwd & ";database=master")
 
         ' With no server name, the light shows the connection as down without trying to connect.
         If mStrSQLSvr = String.Empty Then

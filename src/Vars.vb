@@ -18,6 +18,8 @@ Public Module Vars
     '------Settings
     Public mStrSQLSvr As String = String.Empty
     Public mStrLicSierra As String = String.Empty
+    Public mStrSQLUsr As String = String.Empty
+    Public mStrSQLPwd As String = String.Empty
     Public mFecInicial As String = String.Empty
     Public mFecFinal As String = String.Empty
     Public mPrnPort As String = String.Empty

@@ -135,16 +135,18 @@ Public Module VarsSubsFuncs
 #End Region
 
 #Region "Settings"
-    Private Function LeeSetting(ByVal stNombre As String) As String
+    Private Function LeeSetting(ByVal stNombre As String, Optional ByVal stDefault As String = "") As String
         Using key As RegistryKey = Registry.CurrentUser.OpenSubKey(RegSettings)
-            If key Is Nothing Then Return String.Empty
-            Return CStr(key.GetValue(stNombre, String.Empty))
+            If key Is Nothing Then Return stDefault
+            Return CStr(key.GetValue(stNombre, stDefault))
         End Using
     End Function
 
     Public Sub LeeSettings()
         mStrSQLSvr = LeeSetting("SQLSvr")
         mStrLicSierra = LeeSetting("LicSierra")
+        mStrSQLUsr = LeeSetting("SQLUsr", "sa")
+        mStrSQLPwd = LeeSetting("SQLPwd")
         LeeSettingsPrn()
     End Sub
 
