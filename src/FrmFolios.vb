@@ -534,6 +534,11 @@ Public Class FrmFolios
     End Sub
 
     Private Sub BtnGrabaOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGrabaOrder.Click
+        BtnGrabaOrder.Enabled = False
+        ProgressBar1.Value = 0
+        ' Progress is reported as a line count rather than a percent, so Maximum must equal the
+        ' number of lines written.
+        ProgressBar1.Maximum = listOrderQ.Count
 
         BGWGrabar.WorkerReportsProgress = True
         BGWGrabar.WorkerSupportsCancellation = True
@@ -542,7 +547,6 @@ Public Class FrmFolios
     End Sub
 
     Private Sub BGWGrabar_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BGWGrabar.DoWork
-        BtnGrabaOrder.Enabled = False
         Dim errYes As Boolean = False
         Dim counter As Integer
 
@@ -555,11 +559,6 @@ Public Class FrmFolios
             ListOrderTemp.RemoveAt(i)
             ListOrderTemp.Insert(i, listOrderQ(i))
         Next
-
-        ProgressBar1.Value = 0
-        ' Progress is reported as a line count rather than a percent, so Maximum must equal the
-        ' number of lines written.
-        ProgressBar1.Maximum = ListOrderTemp.Count
 
         Dim sourceFolder As String = System.IO.Path.GetDirectoryName(mStrOrdSourceFile)
         Dim sourceFileName As String = System.IO.Path.GetFileNameWithoutExtension(mStrOrdSourceFile)
@@ -582,16 +581,17 @@ Public Class FrmFolios
         If errYes = False Then
             Try
                 ' file in which you are going to write
-                Dim SW As New StreamWriter(mStrOrdSourceFile, False, System.Text.Encoding.Default)
+                Using SW As New StreamWriter(mStrOrdSourceFile, False, System.Text.Encoding.Default)
 
-                For Each stOrder As String In ListOrderTemp
-                    SW.WriteLine(stOrder)
-                    ' update worker progress to current counter value
-                    counter = counter + 1
-                    BGWGrabar.ReportProgress(counter)
-                Next
+                    For Each stOrder As String In ListOrderTemp
+                        SW.WriteLine(stOrder)
+                        ' update worker progress to current counter value
+                        counter = counter + 1
+                        BGWGrabar.ReportProgress(counter)
+                    Next
 
-                SW.Close()
+                    SW.Close()
+                End Using
 
             Catch ex As Exception
                 MsgBox("Error al Grabar Archivo " & mStrOrdSourceFile & vbCrLf & ex.Message(), MsgBoxStyle.Exclamation)

@@ -123,6 +123,8 @@ Public Class FoliosTests
             Selecciona(frm, "000103")
             Tecla(frm, "f"c)
             frm.BtnGrabaOrder.PerformClick()
+            ' Mientras graba, el boton queda deshabilitado y un segundo clic no hace nada.
+            frm.BtnGrabaOrder.PerformClick()
             Dim limite As Date = Now.AddSeconds(10)
             Do While (frm.BGWGrabar.IsBusy OrElse Not frm.BtnGrabaOrder.Enabled) AndAlso Now < limite
                 Application.DoEvents()
