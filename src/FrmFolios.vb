@@ -709,7 +709,7 @@ Public Class FrmFolios
             Next
 
         Catch ex As Exception
-
+            MsgBox("Error al leer BDRfc" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
         Finally
             cn.Close()
             cn.Dispose()

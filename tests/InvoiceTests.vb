@@ -25,12 +25,13 @@ Public Class InvoiceTests
     End Sub
 
     <Fact>
-    Public Sub LeeBDRfc_SinBaseDelAnio_NoMarcaNada()
+    Public Sub LeeBDRfc_SinBaseDelAnio_AvisaElErrorYNoMarcaNada()
         Using frm As FrmFolios = AbreFolios(), d As New Dialogos(responde:=Fechas(#3/15/2023#, #3/15/2023#))
             mStrSQLSvr = ServidorSql
             mStrLicSierra = "1234"
             frm.BtnLeeBD.PerformClick()
-            Assert.Equal({"0 Folios Marcados!"}, d.Mensajes)
+            Assert.StartsWith("Error al leer BDRfc", d.Mensajes.First())
+            Assert.Equal("0 Folios Marcados!", d.Mensajes.Last())
             Assert.Equal(File.ReadAllLines("C:\Pos\Order1.que"), listOrderQ)
         End Using
     End Sub
