@@ -191,7 +191,7 @@ Partial Class FrmImpNtas
         '
         Me.cboBaud.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboBaud.FormattingEnabled = True
-        Me.cboBaud.Items.AddRange(New Object() {"300", "600", "1200", "2400", "4800", "9600", "14400", "28800", "36000", "115000"})
+        Me.cboBaud.Items.AddRange(New Object() {"300", "600", "1200", "2400", "4800", "9600", "14400", "28800", "38400", "115200"})
         Me.cboBaud.Location = New System.Drawing.Point(10, 75)
         Me.cboBaud.Name = "cboBaud"
         Me.cboBaud.Size = New System.Drawing.Size(60, 21)
