@@ -283,13 +283,15 @@ Partial Public Class FrmManQueV1
         CheckRfcConn()
         btnConn.BackColor = If(bolConn, Color.Green, Color.Red)
         ReadOrderDates()
-        ' La entrada 0 ("010101") no es archivo: el renglon i del combo abre Order<i+1>.que.
+        ' La entrada 0 ("010101") no es archivo: el renglon i del combo abre el (i+1)-esimo Order<n>.que
+        ' que existe, pues ReadOrderDates no agrega nada por un archivo faltante.
         CboOrder.Items.AddRange(lstOrderDates.Skip(1).ToArray())
         If CboOrder.Items.Count > 0 Then CboOrder.SelectedIndex = 0
     End Sub
 
     Private Sub BtnOpenOrder_Click(sender As Object, e As EventArgs) Handles BtnOpenOrder.Click
-        If LeeOrderQue("C:\Pos\Order" & (CboOrder.SelectedIndex + 1).ToString & ".que") Then
+        Dim lstN As List(Of Integer) = Enumerable.Range(1, 7).Where(Function(n) System.IO.File.Exists("C:\Pos\Order" & n & ".que")).ToList()
+        If LeeOrderQue("C:\Pos\Order" & lstN.ElementAtOrDefault(CboOrder.SelectedIndex).ToString & ".que") Then
             Me.Text = "LanviTix - " & mStrOrdSourceFile
         End If
     End Sub

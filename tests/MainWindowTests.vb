@@ -63,6 +63,14 @@ Public Class MainWindowTests
         Assert.Equal(Of Object)(87D, dtMQueRecs.Rows(1)("Credits"))
         Assert.Equal(6, dtMQueTran.Rows.Count)
         Assert.Equal({"10610", "10620", "92000"}, dtMQueTran.Select("LastTransPointer = '000005'").Select(Function(r) CStr(r("Plu"))))
+
+        ' Sin Order1.que, el primer renglon es la fecha de Order2.que y abre ese archivo.
+        PreparaPos("Order2.que")
+        Using frm As New FrmManQueV1, d As New Dialogos()
+            frm.Show()
+            frm.BtnOpenOrder.PerformClick()
+            Assert.Equal("LanviTix - C:\Pos\Order2.que", frm.Text)
+        End Using
     End Sub
 
     <Fact>
