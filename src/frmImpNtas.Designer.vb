@@ -25,7 +25,7 @@ Partial Class FrmImpNtas
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmImpNtas))
         Me.Label1 = New System.Windows.Forms.Label()
         Me.groupBox2 = New System.Windows.Forms.GroupBox()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.BtnPrueba = New System.Windows.Forms.Button()
         Me.LblTcpPort = New System.Windows.Forms.Label()
         Me.lblData = New System.Windows.Forms.Label()
         Me.cboData = New System.Windows.Forms.ComboBox()
@@ -39,7 +39,7 @@ Partial Class FrmImpNtas
         Me.lblPort = New System.Windows.Forms.Label()
         Me.cboBaud = New System.Windows.Forms.ComboBox()
         Me.cboPort = New System.Windows.Forms.ComboBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.BtnGuardar = New System.Windows.Forms.Button()
         Me.CboType = New System.Windows.Forms.ComboBox()
         Me.groupBox2.SuspendLayout()
         Me.SuspendLayout()
@@ -55,7 +55,7 @@ Partial Class FrmImpNtas
         '
         'groupBox2
         '
-        Me.groupBox2.Controls.Add(Me.Button2)
+        Me.groupBox2.Controls.Add(Me.BtnPrueba)
         Me.groupBox2.Controls.Add(Me.LblTcpPort)
         Me.groupBox2.Controls.Add(Me.lblData)
         Me.groupBox2.Controls.Add(Me.cboData)
@@ -76,14 +76,14 @@ Partial Class FrmImpNtas
         Me.groupBox2.TabStop = False
         Me.groupBox2.Text = "Opciones"
         '
-        'Button2
+        'BtnPrueba
         '
-        Me.Button2.Location = New System.Drawing.Point(203, 13)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(25, 23)
-        Me.Button2.TabIndex = 41
-        Me.Button2.Text = "Button2"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.BtnPrueba.Location = New System.Drawing.Point(203, 13)
+        Me.BtnPrueba.Name = "BtnPrueba"
+        Me.BtnPrueba.Size = New System.Drawing.Size(25, 23)
+        Me.BtnPrueba.TabIndex = 41
+        Me.BtnPrueba.Text = "Button2"
+        Me.BtnPrueba.UseVisualStyleBackColor = True
         '
         'LblTcpPort
         '
@@ -209,14 +209,14 @@ Partial Class FrmImpNtas
         Me.cboPort.TabIndex = 10
         Me.cboPort.TabStop = False
         '
-        'Button1
+        'BtnGuardar
         '
-        Me.Button1.Location = New System.Drawing.Point(183, 207)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(75, 23)
-        Me.Button1.TabIndex = 47
-        Me.Button1.Text = "Save"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.BtnGuardar.Location = New System.Drawing.Point(183, 207)
+        Me.BtnGuardar.Name = "BtnGuardar"
+        Me.BtnGuardar.Size = New System.Drawing.Size(75, 23)
+        Me.BtnGuardar.TabIndex = 47
+        Me.BtnGuardar.Text = "Save"
+        Me.BtnGuardar.UseVisualStyleBackColor = True
         '
         'CboType
         '
@@ -236,7 +236,7 @@ Partial Class FrmImpNtas
         Me.ClientSize = New System.Drawing.Size(815, 367)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.groupBox2)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.BtnGuardar)
         Me.Controls.Add(Me.CboType)
         Me.Font = New System.Drawing.Font("Consolas", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -253,7 +253,7 @@ Partial Class FrmImpNtas
     End Sub
     Private WithEvents Label1 As System.Windows.Forms.Label
     Private WithEvents groupBox2 As System.Windows.Forms.GroupBox
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents BtnPrueba As System.Windows.Forms.Button
     Private WithEvents LblTcpPort As System.Windows.Forms.Label
     Private WithEvents lblData As System.Windows.Forms.Label
     Private WithEvents cboData As System.Windows.Forms.ComboBox
@@ -267,6 +267,6 @@ Partial Class FrmImpNtas
     Private WithEvents lblPort As System.Windows.Forms.Label
     Private WithEvents cboBaud As System.Windows.Forms.ComboBox
     Private WithEvents cboPort As System.Windows.Forms.ComboBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents BtnGuardar As System.Windows.Forms.Button
     Friend WithEvents CboType As System.Windows.Forms.ComboBox
 End Class

@@ -100,7 +100,7 @@ Public Class FrmImpNtas
         cboStop.Visible = bol
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub BtnGuardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnGuardar.Click
 
         GuardarSetts()
     End Sub
@@ -135,7 +135,7 @@ Public Class FrmImpNtas
         GuardaSettingsPrn()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub BtnPrueba_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrueba.Click
 
         DefinePuerto()
         ' The test page stops before any output if the port cannot be prepared.

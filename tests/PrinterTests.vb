@@ -9,7 +9,7 @@ Public Class PrinterTests
             frm.CboType.SelectedIndex = 2
             frm.txbIP.Text = "127.0.0.1"
             frm.txbTCPPort.Text = "9101"
-            frm.Button1.PerformClick()
+            frm.BtnGuardar.PerformClick()
         End Using
         mPrnPort = String.Empty
         Using frm As New FrmImpNtas
@@ -20,7 +20,7 @@ Public Class PrinterTests
             Assert.Equal("9101", frm.txbTCPPort.Text)
             frm.CboType.SelectedIndex = 1
             Assert.False(frm.txbIP.Visible)
-            frm.Button1.PerformClick()
+            frm.BtnGuardar.PerformClick()
         End Using
         Using frm As New FrmImpNtas
             frm.Show()
@@ -36,8 +36,8 @@ Public Class PrinterTests
             frm.CboType.SelectedIndex = 2
             frm.txbIP.Text = "127.0.0.1"
             frm.txbTCPPort.Text = imp.Puerto.ToString
-            frm.Button1.PerformClick()
-            frm.Button2.PerformClick()
+            frm.BtnGuardar.PerformClick()
+            frm.BtnPrueba.PerformClick()
             Assert.Equal(Corte & "123456789012345678901234567890123456789012" & vbLf & "         1         2         3         4  " & vbLf &
                          ChrW(27) & "a" & ChrW(0) & "IZQUIERDA" & vbLf & ChrW(27) & "a" & ChrW(1) & "CENTRO" & vbLf &
                          ChrW(27) & "a" & ChrW(2) & "DERECHA" & vbLf & ChrW(27) & "a" & ChrW(1) & "CENTRO" & vbLf & Corte, imp.Texto(2))
