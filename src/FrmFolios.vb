@@ -322,7 +322,7 @@ Public Class FrmFolios
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLeeFolios.Click
+    Private Sub BtnLeeFolios_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnLeeFolios.Click
         LeeFoliosTxt()
     End Sub
 

@@ -15,7 +15,7 @@ Partial Public Class FrmManQueV1
 
 #Region "Funciones"
     Public Function MarcaFolio(ByVal stFolio As String, ByVal stStatus As String, ByVal stPointer As String) As Integer
-        Dim lkArt As Integer = 0
+        Dim intMarcado As Integer = 0
         Dim nRows() As DataRow
 
         ' "N" becomes a space before it is stored, so a pending order is written as a blank
@@ -37,12 +37,12 @@ Partial Public Class FrmManQueV1
             If nRows.Count > 0 Then
                 nRows(0).Item("F") = stStatus
                 MarcaOrderQue(nRows(0).Item("Pointer"), stStatus)
-                lkArt = 1
+                intMarcado = 1
             End If
         Catch ex As Exception
-            lkArt = 0
+            intMarcado = 0
         End Try
-        Return lkArt
+        Return intMarcado
     End Function
 
     Public Sub MarcaOrderQue(ByVal strPointer As String, ByVal stStatus As String)
