@@ -338,7 +338,6 @@ Public Class FrmFolios
 
         If File.Exists("C:\Pos\Folios.Txt") Then
             Try
-                File.ReadAllLines("C:\Pos\Folios.Txt")
                 TextoEnHex = String.Join("", System.IO.File.ReadAllBytes("C:\Pos\Folios.Txt").Select(Function(b) b.ToString("X2")).ToArray())
                 ' Each byte becomes two hex characters, so a 38-character block is one 19-byte
                 ' record. For example, a 57-byte file gives 114 hex characters, which is 3 records
@@ -354,7 +353,7 @@ Public Class FrmFolios
                 For InicioX = 0 To stCadena.Count - 1
                     ' This skips the first 2 bytes (4 hex characters) of each record and passes
                     ' the next 6 bytes (12 hex characters) to HexToStr to get the folio.
-                    stCadena(InicioX) = HexToStr(stCadena(InicioX).ToString.Substring(4, 12))
+                    stCadena(InicioX) = HexToStr(stCadena(InicioX).Substring(4, 12))
                 Next
 
                 For Each s As String In stCadena
@@ -419,9 +418,7 @@ Public Class FrmFolios
 
 
 
-        st = "LastTransPointer = '" & stPointer & "' AND Plu Not Like '9%'"
-        ' This filter replaces the previous one, so payment (Plu 9...) and voided rows are listed
-        ' too.
+        ' All the account's rows are listed, payment (Plu 9...) and voided rows too.
         st = "LastTransPointer = '" & stPointer & "'"
 
         dr = dtMQueTran.Select(st, "Pointer")
@@ -468,7 +465,6 @@ Public Class FrmFolios
         If Not stot = 0 Then
 
             Dim NewRow As DataRow = dt.NewRow()
-            NewRow = dt.NewRow()
             NewRow.Item("ModDesc") = "========TOTAL========"
             NewRow.Item("Quantity") = qty
             NewRow.Item("Amount") = stot
@@ -679,16 +675,13 @@ Public Class FrmFolios
     Public Function GetSQLFolios(ByVal stServer As String, ByVal stLic As String, ByVal stInicial As String, ByVal stFinal As String) As List(Of String)
 
         Dim dr As DataRow
-        Dim cn As New SqlConnection
-        Dim cm, cm2 As New SqlCommand
         Dim stC As String
         Dim dt As New DataTable
         ' The database name is built from the license and the first four characters of
         ' mFecInicial.
-        cn = New SqlConnection("Server=" & stServer & ";uid=" & mStrSQLUsr & ";pwd=" & mStrSQLPwd & ";database=BDRfc_" & stLic & "_" & mFecInicial.Substring(0, 4))
+        Dim cn As New SqlConnection("Server=" & stServer & ";uid=" & mStrSQLUsr & ";pwd=" & mStrSQLPwd & ";database=BDRfc_" & stLic & "_" & mFecInicial.Substring(0, 4))
         Dim ListFacFolios As New List(Of String)
 
-        ListFacFolios.Clear()
         Try
 
             cn.Open()
@@ -713,7 +706,6 @@ Public Class FrmFolios
         Finally
             cn.Close()
             cn.Dispose()
-            cn = Nothing
         End Try
 
         Return ListFacFolios

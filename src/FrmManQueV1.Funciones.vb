@@ -76,13 +76,11 @@ Partial Public Class FrmManQueV1
         btnConn.Region = New Region(GP)
 
         'Agrego el control a la pestaña
-        Me.Controls.Add(CType(btnConn, Control))
+        Me.Controls.Add(btnConn)
     End Sub
 
     Public Sub CheckRfcConn()
-        Dim sqlCnn As New SqlConnection
-        Dim sqlCmd As New SqlCommand
-        sqlCnn = New SqlConnection("Server=" & mStrSQLSvr & ";uid=" & mStrSQLUsr & ";pwd=" & mStrSQLPwd & ";database=master")
+        Dim sqlCnn As New SqlConnection("Server=" & mStrSQLSvr & ";uid=" & mStrSQLUsr & ";pwd=" & mStrSQLPwd & ";database=master")
 
         ' With no server name, the light shows the connection as down without trying to connect.
         If mStrSQLSvr = String.Empty Then
