@@ -306,13 +306,13 @@ Public Class FrmFolios
     Private Sub TxbCuenta_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxbCuenta.KeyPress
 
         ' Only digits, Backspace and Enter get through.
-        If Not IsNumeric(e.KeyChar) And e.KeyChar <> Chr(8) And e.KeyChar <> Chr(13) Then  'Chr(13) = RETURN/ENTER; Chr(8) = BACKSPACE
+        If Not IsNumeric(e.KeyChar) And e.KeyChar <> ControlChars.Back And e.KeyChar <> ControlChars.Cr Then
             e.Handled = True
             Exit Sub
         End If
 
         ' Handle Enter key pressed
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             ' On Enter the account is left-padded with zeros to six digits. For example, "42"
             ' becomes "000042".
             TxbCuenta.Text = TxbCuenta.Text.PadLeft(6, "0")
